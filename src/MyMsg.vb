@@ -145,7 +145,7 @@ Class MyMsg
     End Sub
 
     Friend Shared Sub YN(ByVal body As String, ByVal showCloseButton As Boolean, ByVal yes As System.Action)
-        YN(body, "AVISO", False, yes, Nothing, W_WIDTH, W_HEIGHT)
+        YN(body, "AVISO", showCloseButton, yes, Nothing, W_WIDTH, W_HEIGHT)
     End Sub
 
     Friend Shared Sub YN(ByVal body As String, ByVal subject As String, ByVal yes As System.Action)
@@ -225,7 +225,7 @@ Class MyMsg
     End Sub
 
     Friend Shared Sub YN(ByVal body As String, ByVal showCloseButton As Boolean, ByVal yes As System.Action(Of Object), ByVal yes_param As Object)
-        YN(body, "AVISO", False, yes, yes_param, Nothing, Nothing, W_WIDTH, W_HEIGHT)
+        YN(body, "AVISO", showCloseButton, yes, yes_param, Nothing, Nothing, W_WIDTH, W_HEIGHT)
     End Sub
 
     Friend Shared Sub YN(ByVal body As String, ByVal subject As String, ByVal yes As System.Action(Of Object), ByVal yes_param As Object)
