@@ -113,6 +113,7 @@ Public Class MenuAgendaTests
         Using e As New Ecra()
             Dim booking = e.Events("sbAgenda")(1)
             Dim slot = e.Events("sbHorario")(0)
+            Assert.All(booking.ContextMenuStrip.Items.Cast(Of ToolStripItem), Sub(i) Assert.NotNull(i.Image))
             PickMenu(booking, "Eliminar")
             PickMenu(slot, "Inserir marcação")
             Assert.Equal({booking.Tag, slot.Tag}, e.Raised)

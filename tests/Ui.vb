@@ -66,7 +66,7 @@ Friend Module Ui
 End Module
 
 ''' <summary>
-''' A MenuAgenda in a shown window, filled and answered as the example host does, with the events
+''' A MenuAgenda in a shown window, filled as the example host fills it, with the events
 ''' it raises kept in order.
 ''' </summary>
 Friend Class Ecra
