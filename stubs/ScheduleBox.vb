@@ -82,8 +82,9 @@ Namespace Gizmox.WebGUI.Forms
 
         Protected Overrides Sub OnLayout(e As WF.LayoutEventArgs)
             MyBase.OnLayout(e)
+            Dim first = WeekStart()
             For Each ev In Controls.OfType(Of ScheduleBoxEvent)()
-                Dim dia = (ev.Start.Date - WeekStart()).Days
+                Dim dia = (ev.Start.Date - first).Days
                 Dim top = HeaderHeight + ev.Start.TimeOfDay.TotalHours * HourHeight
                 Dim bottom = HeaderHeight + ev.End.TimeOfDay.TotalHours * HourHeight
                 ev.Visible = dia >= 0 AndAlso dia < DaysShown
@@ -94,6 +95,7 @@ Namespace Gizmox.WebGUI.Forms
         Protected Overrides Sub OnPaint(e As WF.PaintEventArgs)
             MyBase.OnPaint(e)
             Dim g = e.Graphics
+            Dim first = WeekStart()
             For h = 0 To 23
                 Dim y = HeaderHeight + h * HourHeight
                 If h < WorkStartHour OrElse h >= WorkEndHour Then g.FillRectangle(Brushes.WhiteSmoke, HourColumnWidth, y, Width, HourHeight)
@@ -103,7 +105,7 @@ Namespace Gizmox.WebGUI.Forms
             For d = 0 To DaysShown - 1
                 Dim x = HourColumnWidth + d * DayWidth
                 g.DrawLine(Pens.Gainsboro, x, 0, x, Height)
-                g.DrawString(WeekStart().AddDays(d).ToString("dd/MM"), Font, Brushes.Black, x + 2, 3)
+                g.DrawString(first.AddDays(d).ToString("dd/MM"), Font, Brushes.Black, x + 2, 3)
             Next
         End Sub
 
