@@ -78,7 +78,8 @@ Class MyMsg
     ''' <summary>
     ''' Every other W overload ends here. The closed callback is hooked to FormClosed before
     ''' ShowDialog, so it runs however the box is closed. The lambda drops the sender and
-    ''' arguments of FormClosed, which a System.Action cannot take.
+    ''' arguments of FormClosed, which a System.Action cannot take. OK, the box's only way out,
+    ''' also disposes it.
     ''' </summary>
     Friend Shared Sub W(ByVal body As String, ByVal subject As String, ByVal closed As Action, ByVal width As Integer, ByVal height As Integer)
         Dim m As New MyOwnMessageBox
