@@ -159,7 +159,7 @@ Public Class JMarcacaoAgenda
 
     End Sub
 
-    Private Sub JMarcacaoTesteBasico_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub JMarcacaoAgenda_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         dirtyWarning.SetWarningControl(btGravar)
         dirtyWarning.SetControlsToHandlerWhenDirty(Me)
     End Sub

@@ -29,7 +29,7 @@ Public Class MenuAgenda
     Public Property InPopulateMode As Boolean
     Public Property ModuleContext As ModuleContext = New ModuleContext()
 
-    Private Sub MenuAgendaAvaliacoes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub MenuAgenda_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.cmEditar.Icon = MyResources.GetIcon(MyResourcesIcons.calendar_edit)
         Me.cmEliminar.Icon = MyResources.GetIcon(MyResourcesIcons.calendar_delete)
         Me.cmDetalhes.Icon = MyResources.GetIcon(MyResourcesIcons.information)
@@ -89,12 +89,12 @@ Public Class MenuAgenda
 
         For Each h As Horario In l
 
-            ' 3 - ScheduleBox possui uma baita coleção de eventos que podem ser adicionados a qualquer momento.
+            ' ScheduleBox possui uma baita coleção de eventos que podem ser adicionados a qualquer momento.
             ' É aqui que os elementos vão ser adicionados. Basta fazer: 
             '      myscheduleBox.Events.Add(...parametros bla bla bla)
             hsevent = Me.sbHorario.Events.Add(h.Celula(), h.DataInicio(), h.DataTermo().AddSeconds(-1))
 
-            ' 5 - A propriedade TAG serve para armazenar dados no elemento; não é visual.
+            ' A propriedade TAG serve para armazenar dados no elemento; não é visual.
             '
             ' Quero utilizar isso exatamente para identificar quando o usuário clicar num certo evento, posso recuperar os
             ' dados que o mesmo contém.
@@ -117,7 +117,6 @@ Public Class MenuAgenda
                 agendaevent.Tag = a
                 agendaevent.ContextMenu = Me.cmAgenda
             Else
-                Dim activityDate = a.CreatedOn
                 Dim ddmmyy = a.CreatedOn.To_ddmmyyyy_ZeroPadded
                 Dim dHour = a.CreatedOn.Hour
 
