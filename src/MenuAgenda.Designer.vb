@@ -34,16 +34,16 @@ Partial Class MenuAgenda
 		Me.cmHorario = New Gizmox.WebGUI.Forms.ContextMenu()
 		Me.cmConverter = New Gizmox.WebGUI.Forms.MenuItem()
 		Me.ToolTip1 = New Gizmox.WebGUI.Forms.ToolTip()
-		Dim lbl As Gizmox.WebGUI.Forms.Label
-		Dim Panel2 As Gizmox.WebGUI.Forms.Panel
+		Dim Label1 As Gizmox.WebGUI.Forms.Label
+		Dim Panel1 As Gizmox.WebGUI.Forms.Panel
 		Dim PACimaDTP As Gizmox.WebGUI.Forms.Panel
 		Dim Panel3 As Gizmox.WebGUI.Forms.Panel
 		PACimaDTP = New Gizmox.WebGUI.Forms.Panel()
-		lbl = New Gizmox.WebGUI.Forms.Label()
-		Panel2 = New Gizmox.WebGUI.Forms.Panel()
+		Label1 = New Gizmox.WebGUI.Forms.Label()
+		Panel1 = New Gizmox.WebGUI.Forms.Panel()
 		Panel3 = New Gizmox.WebGUI.Forms.Panel()
 		PACimaDTP.SuspendLayout()
-		Panel2.SuspendLayout()
+		Panel1.SuspendLayout()
 		Panel3.SuspendLayout()
 		Me.spnlCalendario.SuspendLayout()
 		Me.SuspendLayout()
@@ -74,30 +74,30 @@ Partial Class MenuAgenda
 		'
 		'Label1
 		'
-		lbl.Anchor = Gizmox.WebGUI.Forms.AnchorStyles.Top
-		lbl.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-		lbl.Location = New System.Drawing.Point(39, 13)
-		lbl.Name = "Label1"
-		lbl.Size = New System.Drawing.Size(157, 18)
-		lbl.TabIndex = 0
-		lbl.Text = "Marcações do mês"
-		lbl.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+		Label1.Anchor = Gizmox.WebGUI.Forms.AnchorStyles.Top
+		Label1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Label1.Location = New System.Drawing.Point(39, 13)
+		Label1.Name = "Label1"
+		Label1.Size = New System.Drawing.Size(157, 18)
+		Label1.TabIndex = 0
+		Label1.Text = "Marcações do mês"
+		Label1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
 		'
 		'Panel1
 		'
-		Panel2.BorderStyle = Gizmox.WebGUI.Forms.BorderStyle.FixedSingle
-		Panel2.Controls.Add(Me.lstMarcacoes)
-		Panel2.Controls.Add(lbl)
-		Panel2.Location = New System.Drawing.Point(16, 228)
-		Panel2.Name = "Panel1"
-		Panel2.Size = New System.Drawing.Size(234, 201)
-		Panel2.TabIndex = 0
+		Panel1.BorderStyle = Gizmox.WebGUI.Forms.BorderStyle.FixedSingle
+		Panel1.Controls.Add(Me.lstMarcacoes)
+		Panel1.Controls.Add(Label1)
+		Panel1.Location = New System.Drawing.Point(16, 228)
+		Panel1.Name = "Panel1"
+		Panel1.Size = New System.Drawing.Size(234, 201)
+		Panel1.TabIndex = 0
 		'
 		'lstMarcacoes
 		'
 		Me.lstMarcacoes.Anchor = Gizmox.WebGUI.Forms.AnchorStyles.Top
 		Me.lstMarcacoes.BackColor = System.Drawing.Color.White
-		Me.lstMarcacoes.BorderColor = New Gizmox.WebGUI.Forms.BorderColor(System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(157, Byte), Integer), CType(CType(185, Byte), Integer)))
+		Me.lstMarcacoes.BorderColor = New Gizmox.WebGUI.Forms.BorderColor(System.Drawing.Color.FromArgb(127, 157, 185))
 		Me.lstMarcacoes.CustomTemplate = "already_styled"
 		Me.lstMarcacoes.ForeColor = System.Drawing.Color.DimGray
 		Me.lstMarcacoes.Location = New System.Drawing.Point(39, 32)
@@ -176,7 +176,7 @@ Partial Class MenuAgenda
 		'
 		'lblData
 		'
-		Me.lblData.BackColor = System.Drawing.Color.FromArgb(CType(CType(213, Byte), Integer), CType(CType(213, Byte), Integer), CType(CType(213, Byte), Integer))
+		Me.lblData.BackColor = System.Drawing.Color.FromArgb(213, 213, 213)
 		Me.lblData.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
 		Me.lblData.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.lblData.Location = New System.Drawing.Point(0, 0)
@@ -233,10 +233,10 @@ Partial Class MenuAgenda
 		Me.Controls.Add(Me.spnlCalendario)
 		Me.Controls.Add(Me.lblData)
 		Me.Controls.Add(Panel3)
-		Me.Controls.Add(Panel2)
+		Me.Controls.Add(Panel1)
 		Me.Size = New System.Drawing.Size(1000, 465)
 		PACimaDTP.ResumeLayout(False)
-		Panel2.ResumeLayout(False)
+		Panel1.ResumeLayout(False)
 		Panel3.ResumeLayout(False)
 		Me.spnlCalendario.ResumeLayout(False)
 		Me.ResumeLayout(False)

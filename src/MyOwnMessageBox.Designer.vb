@@ -28,8 +28,8 @@ Partial Class MyOwnMessageBox
         '
         'Panel1
         '
-        Panel1.BackgroundImageLayout = CType(3, Gizmox.WebGUI.Forms.ImageLayout)
-        Panel1.BorderStyle = CType(3, Gizmox.WebGUI.Forms.BorderStyle)
+        Panel1.BackgroundImageLayout = Gizmox.WebGUI.Forms.ImageLayout.Stretch
+        Panel1.BorderStyle = Gizmox.WebGUI.Forms.BorderStyle.Solid
         Panel1.Controls.Add(Me.lblTitulo)
         Panel1.CustomTemplate = "PanelPopUp"
         Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
@@ -83,7 +83,7 @@ Partial Class MyOwnMessageBox
         '
         Me.BackColor = System.Drawing.Color.LightSteelBlue
         Me.BorderColor = New Gizmox.WebGUI.Forms.BorderColor(System.Drawing.Color.Blue)
-        Me.BorderStyle = CType(1, Gizmox.WebGUI.Forms.BorderStyle)
+        Me.BorderStyle = Gizmox.WebGUI.Forms.BorderStyle.FixedSingle
         Me.BorderWidth = New Gizmox.WebGUI.Forms.BorderWidth(3)
         Me.Controls.Add(Me.txtMsg)
         Me.Controls.Add(Panel1)
@@ -93,7 +93,7 @@ Partial Class MyOwnMessageBox
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Size = New System.Drawing.Size(320, 205)
-        Me.StartPosition = CType(1, Gizmox.WebGUI.Forms.FormStartPosition)
+        Me.StartPosition = Gizmox.WebGUI.Forms.FormStartPosition.CenterScreen
         Me.Text = "Form1"
         Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)

@@ -31,7 +31,7 @@ Partial Class MyYesOrNoMessageBox
         '
         'Panel1
         '
-        Panel1.BorderStyle = CType(3, Gizmox.WebGUI.Forms.BorderStyle)
+        Panel1.BorderStyle = Gizmox.WebGUI.Forms.BorderStyle.Solid
         Panel1.Controls.Add(Me.LblMessageBoxTitle)
         Panel1.Controls.Add(Me.btFechar)
         Panel1.CustomTemplate = "PanelPopUp"
@@ -111,7 +111,7 @@ Partial Class MyYesOrNoMessageBox
         '
         Me.BackColor = System.Drawing.Color.LightSteelBlue
         Me.BorderColor = New Gizmox.WebGUI.Forms.BorderColor(System.Drawing.Color.Blue)
-        Me.BorderStyle = CType(1, Gizmox.WebGUI.Forms.BorderStyle)
+        Me.BorderStyle = Gizmox.WebGUI.Forms.BorderStyle.FixedSingle
         Me.BorderWidth = New Gizmox.WebGUI.Forms.BorderWidth(3)
         Me.Controls.Add(Me.txtMsg)
         Me.Controls.Add(Me.BtSim)
@@ -122,7 +122,7 @@ Partial Class MyYesOrNoMessageBox
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Size = New System.Drawing.Size(320, 205)
-        Me.StartPosition = CType(1, Gizmox.WebGUI.Forms.FormStartPosition)
+        Me.StartPosition = Gizmox.WebGUI.Forms.FormStartPosition.CenterScreen
         Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)
 
